@@ -982,9 +982,8 @@ Public Class mainForm
 
         'Local Variable
         Dim oleDBCon As New OleDb.OleDbConnection
-        ' Replaces all three tables with one "User Define" row each, for the period in
-        ' DateTimePicker_From and DateTimePicker_To, from the file of the last load; no month rows
-        ' are built.
+        ' Replaces all three tables with one "User Define" row each, for the period from_date to
+        ' to_date, from the file of the last load; no month rows are built.
         Dim sqlName As String
 
         Dim n As Integer
@@ -1019,8 +1018,8 @@ Public Class mainForm
         ListV3.Items.Clear()
 
         'Operation
-        d1 = DateTimePicker_From.Value          'First Date
-        d2 = DateTimePicker_To.Value            'Last Date
+        d1 = from_date                          'First Date
+        d2 = to_date                            'Last Date
 
         ' Jet reads #yyyy-MM-dd# literals the same way whatever the regional date order. Wstr runs
         ' from midnight of the first day to 23:59:59 of the last, and Between includes both ends.
