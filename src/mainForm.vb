@@ -507,41 +507,43 @@ Public Class mainForm
         '********************************************************************
         'Open an aceview ini file
         Dim oRead As StreamReader = My.Computer.FileSystem.OpenTextFileReader("aceview.ini")
+        Try
 
-        'Load Data 
-        While oRead.Peek >= 0
-            ' Expected layout: a line exactly "[ANALYSIS]" (case-sensitive), then "CNT=<n>" (key
-            ' compared in upper case), then n lines of key=value whose values are the year titles.
-            ' All other lines are skipped.
-            strline = oRead.ReadLine
-            If strline = "[ANALYSIS]" Then
+            'Load Data 
+            While oRead.Peek >= 0
+                ' Expected layout: a line exactly "[ANALYSIS]" (case-sensitive), then "CNT=<n>" (key
+                ' compared in upper case), then n lines of key=value whose values are the year titles.
+                ' All other lines are skipped.
                 strline = oRead.ReadLine
-                str = Split(strline, "=")
-                strtitle = str(0).ToUpper
+                If strline = "[ANALYSIS]" Then
+                    strline = oRead.ReadLine
+                    str = Split(strline, "=")
+                    strtitle = str(0).ToUpper
 
-                If strtitle = "CNT" Then
-                    ' Implicit string-to-Integer conversion: a non-numeric count throws
-                    ' InvalidCastException, and nothing in Load catches it. yTitle has 31 slots,
-                    ' so CNT may be at most 31.
-                    yCnt = str(1)
-                    For n = 0 To yCnt - 1
-                        strline = oRead.ReadLine
-                        str = Split(strline, "=")
-                        yTitle(n) = str(1)
-                    Next
+                    If strtitle = "CNT" Then
+                        ' Implicit string-to-Integer conversion: a non-numeric count throws
+                        ' InvalidCastException, and nothing in Load catches it. yTitle has 31 slots,
+                        ' so CNT may be at most 31.
+                        yCnt = str(1)
+                        For n = 0 To yCnt - 1
+                            strline = oRead.ReadLine
+                            str = Split(strline, "=")
+                            yTitle(n) = str(1)
+                        Next
 
-                    ' Titles are added in reverse, so the last one listed becomes index 0: titles
-                    ' listed A, B, C appear as C, B, A. Index 0 loads feelAnalysis.mdb; every
-                    ' other index loads feelAnalysis_<title>.mdb.
-                    For n = 1 To yCnt
-                        yearCombo.Items.Add(yTitle(yCnt - n))
-                    Next
+                        ' Titles are added in reverse, so the last one listed becomes index 0: titles
+                        ' listed A, B, C appear as C, B, A. Index 0 loads feelAnalysis.mdb; every
+                        ' other index loads feelAnalysis_<title>.mdb.
+                        For n = 1 To yCnt
+                            yearCombo.Items.Add(yTitle(yCnt - n))
+                        Next
 
+                    End If
                 End If
-            End If
-        End While
-
-        oRead.Close()
+            End While
+        Finally
+            oRead.Close()
+        End Try
         ' Setting SelectedIndex raises yearCombo_SelectedIndexChanged, which runs LoadDB against
         ' feelAnalysis.mdb at this point, before ReName is filled from ReTable below. That first
         ' pass queries every reject reason as an empty string while ListV3 still has only its
@@ -551,13 +553,13 @@ Public Class mainForm
         ' ArgumentOutOfRangeException.
         yearCombo.SelectedIndex = 0
 
-        'Today 
+        'Today, or the year's end when the newest title is not this year
         Dim startDate As Date
         ' SelectedItem is a string; DateSerial needs it to convert to a year number.
         startDate = DateSerial(yearCombo.SelectedItem, 1, 1)
 
         DateTimePicker_From.Value = startDate
-        DateTimePicker_To.Value = Today
+        DateTimePicker_To.Value = If(Today.Year = startDate.Year, Today, DateTimePicker_To.MaxDate)
 
         '*****************************************************************
         Dim oleDBCon As New OleDb.OleDbConnection

@@ -46,6 +46,14 @@ Public Class MainFormTests
             Assert.Equal("Data Loaded", form.Label4.Text)
             Assert.True(form.Button1.Enabled AndAlso form.Button2.Enabled AndAlso form.Button3.Enabled)
         End Using
+
+        ' A new year has begun before the ini names it: To stops at that year's end and Load goes on.
+        MakeFolder("[ANALYSIS]", "CNT=1", "Y1=" & Year - 1)
+        MakeThisYear()
+        Using form As mainForm = LoadedForm()
+            Assert.Equal(DateSerial(Year - 1, 12, 31), form.DateTimePicker_To.Value)
+            Assert.Equal(1 + Reasons.Length, form.ListV3.Columns.Count)
+        End Using
     End Sub
 
     <Fact>
