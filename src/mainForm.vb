@@ -1290,8 +1290,7 @@ Public Class mainForm
             rejectItem(0) = "User Define"
             dataItem3 = New ListViewItem(rejectItem(0))
 
-            ' 1 To 9 equals rejectCnt; keep the two in step.
-            For Rcnt = 1 To 9          '(**)
+            For Rcnt = 1 To rejectCnt          '(**)
                 dataItem3.SubItems.Add(rejectItem(Rcnt))
             Next
 
