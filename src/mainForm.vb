@@ -992,7 +992,6 @@ Public Class mainForm
 
         'Total , Month total
         Dim DBitem() As String = {"", "", "", "", "", "", ""}
-        Dim d1, d2 As Date
         Dim f1, f2 As String
         Dim Wstr As String
         Dim dataItem As ListViewItem        'DataList
@@ -1020,14 +1019,11 @@ Public Class mainForm
         ListV3.Items.Clear()
 
         'Operation
-        d1 = from_date                          'First Date
-        d2 = to_date                            'Last Date
-
         ' Jet reads #yyyy-MM-dd# literals the same way whatever the regional date order. Wstr runs
         ' from midnight of the first day to 23:59:59 of the last, and Between includes both ends.
         ' Choosing the same day in both pickers gives that one whole day.
-        f1 = Format(d1, "yyyy-MM-dd")
-        f2 = Format(d2, "yyyy-MM-dd")
+        f1 = Format(from_date, "yyyy-MM-dd")
+        f2 = Format(to_date, "yyyy-MM-dd")
 
         'Make SQL String
         Wstr = "#" & f1 & "# AND #" & f2 & " 23:59:59#"
