@@ -6,10 +6,6 @@ Imports System.IO
 ''' </summary>
 Public Class mainForm
 
-    Private objImg As Bitmap
-    Private oGraphics As Graphics
-    Private mypoints() As PointF
-    Private tCnt As Integer
     ''' <summary>
     ''' Database file name relative to the current directory, set by yearCombo and used by both
     ''' LoadDB and Search_DB.
@@ -42,14 +38,10 @@ Public Class mainForm
         ' Rejected, Deleted, Sent, Printed. The operator section reuses this array, and every
         ' query overwrites its slot before each row is built.
         Dim dbItem() As String = {"", "", "", "", "", "", ""}
-        Dim MothStr() As String = {"Total", "January", "Feburary", "March", "April", _
-                    "May", "June", "July", "August", "September", "October", "November", _
-                    "December"}
         Dim dataItem As ListViewItem            'DataList
 
         'Operator
         Dim opCnt As Integer                    'Operator number
-        Dim dbItem2() As String
         Dim opItem() As String
         Dim dataItem2 As ListViewItem           'DataList
 
@@ -263,7 +255,6 @@ Public Class mainForm
 
         '*******************************************************************************************
         'Operator
-        dbItem2 = New String() {"", "", "", "", "", "", ""}
         ' Room for 1001 operator names, indices 0 to 1000. A longer OpTable raises
         ' IndexOutOfRangeException in the read loop below, which the Catch turns into a message
         ' box and program exit.
@@ -717,7 +708,6 @@ Public Class mainForm
         Dim myRecty As RectangleF           'Retain Rectangle
         Dim strFormat As StringFormat       'String Setting
         Dim t1Str As String
-        Dim t2Str As String
         Dim DetailFont As Font
         Dim sx, sy As Single
 
@@ -998,7 +988,6 @@ Public Class mainForm
 
         'Total Patient Number
         Dim opCnt As Integer                    'Operator number
-        Dim DBitem2() As String
         Dim OPitem() As String
         Dim dataItem2 As ListViewItem           'DataList
 
@@ -1125,7 +1114,6 @@ Public Class mainForm
         'Operator
 
         'Init Array
-        DBitem2 = New String() {"", "", "", "", "", "", ""}
         OPitem = New String(1000) {}
 
         Try
