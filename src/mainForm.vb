@@ -818,15 +818,14 @@ Public Class mainForm
         lWidth = (allWidth - (StartX * 2)) / 10           'The number of object in listview
         allHeight = allHeight - (StartY * 2)
 
-        ' VB names are case-insensitive, so StartY2 and startY2 are the same local.
-        StartY2 = StartY                                'Store the MainLis
+        startY2 = StartY                                'Store the MainLis
         'Colmns()
         For cnt = 0 To totalOP + 1
             e.Graphics.DrawLine(myPen, StartX, StartY, StartX + lWidth * 8, StartY)
             StartY = StartY + RowSpacing
         Next
 
-        StartY = StartY2
+        StartY = startY2
         For cnt = 0 To 7
             ' The operator name column is two widths wide. At cnt = 1 the x advances one extra
             ' width and the line at 50 + 2 widths is drawn twice, giving 8 widths in all, matching
